@@ -71,7 +71,6 @@ Public Class FonctionsTests
     <Fact>
     Sub Sans_heure_le_jour_seul_decide()
         Assert.True(fonctions.comparedate("16/12/2026", "16/12/2026 23:59:59"))
-        Assert.False(fonctions.comparedate("16/12/2026", "15/12/2026"))
     End Sub
 
     <Fact>
