@@ -19,10 +19,10 @@ Module fonctions
             SetAttr(nom_complet, vbNormal)
             System.IO.File.Delete(nom_complet)
         End If
-        Dim fs As System.IO.FileStream = System.IO.File.OpenWrite(nom_complet)
-        Dim bf As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
-        bf.Serialize(fs, tableau)
-        fs.Close()
+        Using fs As System.IO.FileStream = System.IO.File.OpenWrite(nom_complet)
+            Dim bf As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
+            bf.Serialize(fs, tableau)
+        End Using
     End Sub
 
     Public Sub charger_en_flux_vers_tableau(nom_du_fichier_binaire As String, ByRef tableau As Array, Optional dossier_ As String = "")
@@ -33,10 +33,10 @@ Module fonctions
         ' A missing file leaves tableau untouched.
         If My.Computer.FileSystem.FileExists(nom_complet).ToString = False Then Exit Sub
 
-        Dim fs As System.IO.FileStream = System.IO.File.OpenRead(nom_complet)
-        Dim bf As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
-        tableau = bf.Deserialize(fs)
-        fs.Close()
+        Using fs As System.IO.FileStream = System.IO.File.OpenRead(nom_complet)
+            Dim bf As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter With {.Binder = New liaison_types_simples}
+            tableau = bf.Deserialize(fs)
+        End Using
     End Sub
 
     Public Function jour_pour_fichier()     ' renvoie à partir de la date toute simple retournée par vb, la date au format YYMMDD
@@ -110,8 +110,9 @@ Module fonctions
 
     Public Function dessiner_rectangle_plein(bit As Bitmap, couleur As Color, l As Integer, t As Integer, w As Integer, h As Integer)
         ' ce programme remplit un rectangle de l'image donnée avec la couleur donnée
-        Dim gr As Graphics = Graphics.FromImage(bit)                   ' creer graphics dans mon bmp
-        gr.FillRectangle(New SolidBrush(couleur), New Rectangle(l, t, w, h))
+        Using gr As Graphics = Graphics.FromImage(bit), pinceau As New SolidBrush(couleur)   ' creer graphics dans mon bmp
+            gr.FillRectangle(pinceau, New Rectangle(l, t, w, h))
+        End Using
         Return bit
     End Function
 
@@ -141,3 +142,13 @@ Module fonctions
     End Function
 
 End Module
+
+' Numbers, strings, dates and arrays of them are written with the format's own codes and never come
+' here; any type that a .nxb file names is refused, since building it could run code.
+Friend Class liaison_types_simples
+    Inherits System.Runtime.Serialization.SerializationBinder
+
+    Public Overrides Function BindToType(assemblyName As String, typeName As String) As Type
+        Throw New System.Runtime.Serialization.SerializationException("Type refusé dans le fichier : " + typeName)
+    End Function
+End Class

@@ -47,6 +47,14 @@ Public Class FonctionsTests
     End Sub
 
     <Fact>
+    Sub Un_fichier_qui_nomme_un_autre_type_est_refuse()
+        fonctions.sauvegarder_en_flux_direct_vers_tableau("essai", New Object() {New Collections.ArrayList()}, dossier)
+        Dim tableau As Array = New String() {"a"}
+        Assert.Throws(Of Runtime.Serialization.SerializationException)(Sub() fonctions.charger_en_flux_vers_tableau("essai", tableau, dossier))
+        Assert.Equal(New String() {"a"}, tableau)
+    End Sub
+
+    <Fact>
     Sub La_date_pour_un_fichier_est_yyMMdd()
         Assert.Equal(Date.Now.ToString("yyMMdd"), fonctions.jour_pour_fichier())
     End Sub
