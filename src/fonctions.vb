@@ -10,10 +10,9 @@ Module fonctions
 
     Public Sub sauvegarder_en_flux_direct_vers_tableau(nom_du_fichier_binaire As String, tableau As Array, Optional dossier_ As String = "")
         ' tableau peut etre un tableau de n'importe quoi à n'importe quelle dimension, ça s'appelle la serialization, il enregistre le tableau tel qu'il est en mémoire
-        Dim chemin_racine As String = Form1.ApplicationStartuppath
-        If dossier_ = "" Then : dossier_ = chemin_racine : End If
+        If dossier_ = "" Then : dossier_ = Form1.ApplicationStartuppath : End If
         Dim nom_complet As String = dossier_ + "\" + nom_du_fichier_binaire + ".nxb"
-        If My.Computer.FileSystem.FileExists(nom_complet).ToString Then
+        If My.Computer.FileSystem.FileExists(nom_complet) Then
             ' The attribute is reset so a read-only file can still be deleted. OpenWrite does not
             ' truncate, so old bytes would otherwise remain after shorter data.
             SetAttr(nom_complet, vbNormal)
@@ -27,11 +26,10 @@ Module fonctions
 
     Public Sub charger_en_flux_vers_tableau(nom_du_fichier_binaire As String, ByRef tableau As Array, Optional dossier_ As String = "")
         ' tableau peut etre un tableau de n'importe quoi à n'importe quelle dimension
-        Dim chemin_racine As String = Form1.ApplicationStartuppath
-        If dossier_ = "" Then : dossier_ = chemin_racine : End If
+        If dossier_ = "" Then : dossier_ = Form1.ApplicationStartuppath : End If
         Dim nom_complet As String = dossier_ + "\" + nom_du_fichier_binaire + ".nxb"
         ' A missing file leaves tableau untouched.
-        If My.Computer.FileSystem.FileExists(nom_complet).ToString = False Then Exit Sub
+        If My.Computer.FileSystem.FileExists(nom_complet) = False Then Exit Sub
 
         Using fs As System.IO.FileStream = System.IO.File.OpenRead(nom_complet)
             Dim bf As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter With {.Binder = New liaison_types_simples}
@@ -72,8 +70,7 @@ Module fonctions
 
     Public Function nb_jours_écoulés(date_antérieure As Date)
         ' Whole days only. A future date gives zero or less.
-        Dim les_jours = Now.Subtract(date_antérieure).Days
-        Return les_jours
+        Return Now.Subtract(date_antérieure).Days
     End Function
 
     Public Function remplacer_caractere_suivant_position(ByRef texteoriginal As String, position_caractere As Integer, car_de_remplacement As String)
@@ -88,7 +85,6 @@ Module fonctions
         ' renvoie le chemin d'accès jusqu'au premier dossier et seulement celui-ci, par exemple d:\dossier
         Dim x As String
         Dim [long], i As Integer
-        x = ""
         x = Left(chemin_origin, 3)
         [long] = Len(chemin_origin)
         ' Starts after the "d:\" prefix, so "d:\a\b" gives "d:\a".
@@ -96,7 +92,7 @@ Module fonctions
             If Mid(chemin_origin, i, 1) = "\" Then
                 Return x
             End If
-            x = (x + Mid(chemin_origin, i, 1))
+            x = x + Mid(chemin_origin, i, 1)
         Next i
         Return x
     End Function
@@ -132,7 +128,7 @@ Module fonctions
                 If colr <> TRANSPARENT Then
                     ' Pixels that land outside the large image are dropped, so dx and dy may be
                     ' negative or past the edges.
-                    If i + dx >= 0 And j + dy >= 0 And i + dx < largeur_grande - 0 And j + dy < hauteur_grande - 0 Then
+                    If i + dx >= 0 And j + dy >= 0 And i + dx < largeur_grande And j + dy < hauteur_grande Then
                         grande_image.SetPixel(i + dx, j + dy, colr)
                     End If
                 End If
