@@ -83,18 +83,18 @@ Module fonctions
 
     Public Function chemin_dossier_racine(chemin_origin As String)
         ' renvoie le chemin d'accès jusqu'au premier dossier et seulement celui-ci, par exemple d:\dossier
-        Dim x As String
+        Dim chemin_racine As String
         Dim [long], i As Integer
-        x = Left(chemin_origin, 3)
+        chemin_racine = Left(chemin_origin, 3)
         [long] = Len(chemin_origin)
         ' Starts after the "d:\" prefix, so "d:\a\b" gives "d:\a".
         For i = 4 To [long]
             If Mid(chemin_origin, i, 1) = "\" Then
-                Return x
+                Return chemin_racine
             End If
-            x = x + Mid(chemin_origin, i, 1)
+            chemin_racine = chemin_racine + Mid(chemin_origin, i, 1)
         Next i
-        Return x
+        Return chemin_racine
     End Function
 
     Public Function alea(entre As Integer, jusque As Integer, Optional randomiz As Boolean = False)
